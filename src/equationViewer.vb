@@ -24,7 +24,7 @@ Public Class equationViewer
     Private randomNumber As New Random
 
     Private img As Bitmap
-    Private s As solution
+    Friend s As solution
 
     Public solutionStep As Integer
 
