@@ -13,6 +13,8 @@ Public Class part
         noDivisor
         noXMultiplier = 4
         noModifier = 8
+        equalConstant = noXMultiplier Or noDivisor
+        xOperator = noModifier Or noDivisor
     End Enum
 
     Private _xMultiplier As Integer
