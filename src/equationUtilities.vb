@@ -124,7 +124,7 @@ Public Class part
                 Return IIf(xMultiplier > 1, multiplier.ToString & "(" & xMultiplier.ToString & "x " & mathOp & " " & modifier.ToString & " / " & divisor.ToString & ")", multiplier.ToString & "(x " & mathOp & " " & modifier.ToString & " / " & divisor.ToString & ")")
 
             Case partStyle.noDivisor
-                Return IIf(xMultiplier > 1, xMultiplier.ToString & "x " & mathOp & " " & modifier.ToString, "x " & mathOp & " " & modifier.ToString)
+                Return IIf(xMultiplier > 1 Or xMultiplier < 0, xMultiplier.ToString & "x " & mathOp & " " & modifier.ToString, "x " & mathOp & " " & modifier.ToString)
 
             Case partStyle.noModifier Or partStyle.noDivisor
                 Return IIf(xMultiplier > 1, xMultiplier.ToString & "x", "x")

@@ -53,9 +53,10 @@ Public Class solution
             steps.Add(initial)
 
             '2. Make the denominators equal 
-            rg = New Regex("\/\s\d+")
+            ' A negative denominator counts by its size; its sign goes into the factor below.
+            rg = New Regex("\/\s(\-)*\d+")
             For Each mh As Match In rg.Matches(s)
-                denominators.Add(CInt(mh.Value.Replace("/ ", "")))
+                denominators.Add(Math.Abs(CInt(mh.Value.Replace("/ ", ""))))
             Next
             ' Only the first three denominators are used. Fewer than two makes the index throw,
             ' and the Catch returns 0.
@@ -71,8 +72,8 @@ Public Class solution
                 Dim newVal As Integer = CInt(im / icurr.divisor)
                 Dim p As part
                 ' A factor of 1 means the term already has the common denominator, so it stays as
-                ' it is.
-                If newVal > 1 Then
+                ' it is. A negative divisor gives a negative factor.
+                If newVal <> 1 Then
                     p = New part(newVal.ToString & "(" & icurr.ToString & ")", part.partStyle.multiplied)
                 Else
                     p = New part(icurr.ToString, part.partStyle.general)

@@ -9,6 +9,7 @@ Public Class rulesTests
     <InlineData("7x - 57 / 3 + 2x + 104 / 8 = 23x - 76 / 8", 12)>
     <InlineData("3x + 92 / 5 - 2x + 58 / 10 = 17x - 44 / 12", 16)>
     <InlineData("3x + 92 / 5 - 2x - 58 / 10 = 2x + 68 / 4", 72)>
+    <InlineData("3x - 50 / -4 + 2x + 4 / 8 = 4x - 4 / 2", 6)>
     Public Sub solverFindsX(equation As String, x As Integer)
         Assert.Equal(CDbl(x), CDbl(New solution().parseEquationString(equation)))
     End Sub
