@@ -50,7 +50,7 @@ Public Class equation
                 End If
             Case Else
                 If result <= 5 Then
-                    Return New equation(r, x, result, True).ToString & " = " & result.ToString
+                    Return New equation(r, x, result, True).ToString
                 Else
                     ' result is above 5, so the upper bound is at least 4. For result 20, element
                     ' is 3 to 14.
