@@ -119,6 +119,9 @@ Public Class equationViewer
             gr.DrawString("x = " & x.ToString, New Font(Parent.Font, FontStyle.Bold), Brushes.Black, 10, (stepsToShow + 1) * 50 + 15)
         End If
 
+        gr.Dispose()
+        ' The bitmap shown until now is replaced, so it is released first.
+        If Image IsNot Nothing Then Image.Dispose()
         Image = img
 
         Return steps - 1
