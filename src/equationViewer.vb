@@ -141,7 +141,7 @@ Public Class equationViewer
     ''' </summary>
     Private Function drawPart(ByVal gr As Graphics, ByVal left As Integer, ByVal top As Integer, ByVal prt As part) As Integer
         Select Case prt.currentStyle
-            Case 0
+            Case part.partStyle.general
                 Dim splitAt As String() = {" / "}
                 Dim textArray() As String = prt.ToString.Split(splitAt, StringSplitOptions.None)
                 Dim textSize As New List(Of SizeF)
@@ -155,7 +155,7 @@ Public Class equationViewer
                 gr.DrawString(textArray(1).Trim, New Font(Parent.Font, FontStyle.Bold), Brushes.Black, left + (textSize(0).Width - textSize(1).Width) / 2, top + 23)
 
                 Return left + textSize(0).Width
-            Case 1
+            Case part.partStyle.multiplied
                 Dim splitAt As Char() = {"("c}
                 Dim textArray() As String = prt.ToString.Split(splitAt)
                 Dim textSize As New List(Of SizeF)
