@@ -9,7 +9,7 @@ Public Class part
     Public Enum partStyle
         ' form of general --> ax +- b / c
         general
-        [multiplied]
+        multiplied
         noDivisor
         noXMultiplier = 4
         noModifier = 8
