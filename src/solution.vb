@@ -33,7 +33,7 @@ Public Class solution
         Try
             ' Each call starts a new list, so a list taken from steps earlier keeps the old steps.
             _steps = New List(Of line)
-            Dim denominators As New List(Of String)
+            Dim denominators As New List(Of Integer)
             Dim im As Integer
             ' Only terms shaped like "3x + 2 / 5" are taken; anything else in the string is
             ' skipped without error.
