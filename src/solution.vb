@@ -15,7 +15,7 @@ Public Class solution
     ''' 6: 24 \ 2 = 12. A zero argument makes Mod throw, so the caller returns 0.
     ''' </summary>
     Private Function lowestCommonDenominator(ByVal n1 As Integer, ByVal n2 As Integer) As Integer
-        Dim lcm = n1 * n2
+        Dim product = n1 * n2
         Dim t As Integer
 
         Do
@@ -27,14 +27,14 @@ Public Class solution
             n1 = n1 Mod n2
         Loop While n1 <> 0
 
-        Return lcm \ n2
+        Return product \ n2
     End Function
     Public Function parseEquationString(ByVal s As String)
         Try
             ' Each call starts a new list, so a list taken from steps earlier keeps the old steps.
             _steps = New List(Of line)
             Dim denominators As New List(Of Integer)
-            Dim im As Integer
+            Dim commonDenominator As Integer
             ' Only terms shaped like "3x + 2 / 5" are taken; anything else in the string is
             ' skipped without error.
             Dim rg As New Regex("\d+x\s(\+|\-)\s(\-)*\d+\s\/\s(\-)*\d+")
@@ -61,15 +61,15 @@ Public Class solution
             ' Only the first three denominators are used. Fewer than two makes the index throw,
             ' and the Catch returns 0.
             If denominators.Count > 2 Then
-                im = lowestCommonDenominator(lowestCommonDenominator(denominators(0), denominators(1)), denominators(2))
+                commonDenominator = lowestCommonDenominator(lowestCommonDenominator(denominators(0), denominators(1)), denominators(2))
             Else
-                im = lowestCommonDenominator(denominators(0), denominators(1))
+                commonDenominator = lowestCommonDenominator(denominators(0), denominators(1))
             End If
             Dim sndline As New line
             For Each icurr As part In initial.parts
                 ' Dividing with "/" gives a Double. CInt brings it back, and the result is exact
-                ' when im is a multiple of the divisor: 12 / 4 = 3.
-                Dim newVal As Integer = CInt(im / icurr.divisor)
+                ' when commonDenominator is a multiple of the divisor: 12 / 4 = 3.
+                Dim newVal As Integer = CInt(commonDenominator / icurr.divisor)
                 Dim p As part
                 ' A factor of 1 means the term already has the common denominator, so it stays as
                 ' it is. A negative divisor gives a negative factor.
@@ -175,33 +175,33 @@ Public Class solution
                 fifthLine.parts.Add(p)
             End If
             steps.Add(fifthLine)
-            Dim siLine As New line
+            Dim sixthLine As New line
             If fifthLine.parts(0).mathOp = "+" Then
                 Dim p = New part(fifthLine.parts(0).xMultiplier & "x", part.partStyle.xOperator)
-                siLine.parts.Add(p)
-                siLine.mathOperator.Add("=")
+                sixthLine.parts.Add(p)
+                sixthLine.mathOperator.Add("=")
                 p = New part((fifthLine.parts(1).modifier - fifthLine.parts(0).modifier).ToString, part.partStyle.equalConstant)
-                siLine.parts.Add(p)
+                sixthLine.parts.Add(p)
             ElseIf fifthLine.parts(0).mathOp = "-" Then
                 Dim p = New part(fifthLine.parts(0).xMultiplier & "x", part.partStyle.xOperator)
-                siLine.parts.Add(p)
-                siLine.mathOperator.Add("=")
+                sixthLine.parts.Add(p)
+                sixthLine.mathOperator.Add("=")
                 p = New part((fifthLine.parts(1).modifier + fifthLine.parts(0).modifier).ToString, part.partStyle.equalConstant)
-                siLine.parts.Add(p)
+                sixthLine.parts.Add(p)
             ElseIf fifthLine.parts(1).mathOp = "+" Then
                 Dim p = New part((fifthLine.parts(0).modifier - fifthLine.parts(1).modifier).ToString, part.partStyle.equalConstant)
-                siLine.parts.Add(p)
-                siLine.mathOperator.Add("=")
+                sixthLine.parts.Add(p)
+                sixthLine.mathOperator.Add("=")
                 p = New part(fifthLine.parts(1).xMultiplier & "x", part.partStyle.xOperator)
-                siLine.parts.Add(p)
+                sixthLine.parts.Add(p)
             ElseIf fifthLine.parts(1).mathOp = "-" Then
                 Dim p = New part((fifthLine.parts(0).modifier + fifthLine.parts(1).modifier).ToString, part.partStyle.equalConstant)
-                siLine.parts.Add(p)
-                siLine.mathOperator.Add("=")
+                sixthLine.parts.Add(p)
+                sixthLine.mathOperator.Add("=")
                 p = New part(fifthLine.parts(1).xMultiplier & "x", part.partStyle.xOperator)
-                siLine.parts.Add(p)
+                sixthLine.parts.Add(p)
             End If
-            steps.Add(siLine)
+            steps.Add(sixthLine)
             'remove duplicate steps
             For i = steps.Count - 1 To 1 Step -1
                 If steps(i).ToString = steps(i - 1).ToString Then
