@@ -7,8 +7,8 @@ Public Class equation
     Private Property override() As Boolean
     Private Property r() As Random
 
-    Public Sub New(ByVal _random As Random, ByVal constant As Integer, ByVal equationResult As Integer, Optional ByVal onePart As Boolean = False)
-        Me.x = constant
+    Public Sub New(ByVal _random As Random, ByVal xValue As Integer, ByVal equationResult As Integer, Optional ByVal onePart As Boolean = False)
+        Me.x = xValue
         Me.result = equationResult
         Me.override = onePart
         r = _random
@@ -55,8 +55,8 @@ Public Class equation
                     ' result is above 5, so the upper bound is at least 4. For result 20, element
                     ' is 3 to 14.
                     Dim element As Decimal = r.Next(3, CInt(result * 0.75))
-                    Dim t As String() = {"+", "-"}
-                    Select Case t(r.Next(0, 2))
+                    Dim mathOperators As String() = {"+", "-"}
+                    Select Case mathOperators(r.Next(0, 2))
                         Case "+"
                             ' The two terms evaluate to result-element and element, which add to
                             ' result.
