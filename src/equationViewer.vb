@@ -24,7 +24,7 @@ Public Class equationViewer
     Private randomNumber As New Random
 
     Private img As Bitmap
-    Friend s As solution
+    Friend solution As solution
 
     Public solutionStep As Integer
 
@@ -46,12 +46,12 @@ Public Class equationViewer
             ' The right side passes True, so it is always a single term and never split further.
             equationString = New equation(randomNumber, x, result).ToString() & " = " & New equation(randomNumber, x, result, True).ToString()
 
-            s = New solution
+            solution = New solution
 
             equationXResult = Integer.MinValue
             ' A failed TryParse sets the value to 0, which never equals x (at least 2), so the
             ' loop tries again.
-            Integer.TryParse(s.parseEquationString(System.Text.RegularExpressions.Regex.Replace(equationString, "(\(|\))", "")), equationXResult)
+            Integer.TryParse(solution.parseEquationString(System.Text.RegularExpressions.Regex.Replace(equationString, "(\(|\))", "")), equationXResult)
 
         Loop While Not equationXResult = x
 
@@ -70,7 +70,7 @@ Public Class equationViewer
         Dim eq As New equationEventArgs
         eq.currentStep = steps
         ' One stage more than solution rows: the last stage adds the answer.
-        eq.steps = s.steps.Count + 1
+        eq.steps = solution.steps.Count + 1
 
         RaiseEvent equationChanged(Me, eq)
 
@@ -88,8 +88,8 @@ Public Class equationViewer
 
         ' On the answer stage only the existing rows are drawn, and the extra row holds the
         ' answer.
-        If steps > s.steps.Count Then
-            stepsToShow = s.steps.Count - 1
+        If steps > solution.steps.Count Then
+            stepsToShow = solution.steps.Count - 1
         Else
             stepsToShow = steps - 1
         End If
@@ -99,12 +99,12 @@ Public Class equationViewer
         For x As Integer = 0 To stepsToShow
             Dim left As Integer = 10
             Dim partCount As Integer = 0
-            For Each prt As part In s.steps(x).parts
+            For Each prt As part In solution.steps(x).parts
                 left = drawPart(gr, left, x * 50, prt)
                 ' n parts take n-1 operators, so none follows the last part. With 3 parts,
                 ' operators 0 and 1 are drawn.
-                If partCount <= s.steps(x).parts.Count - 2 Then
-                    left = drawOperator(gr, left, x * 50, s.steps(x).mathOperator(partCount))
+                If partCount <= solution.steps(x).parts.Count - 2 Then
+                    left = drawOperator(gr, left, x * 50, solution.steps(x).mathOperator(partCount))
                     partCount += 1
                 End If
             Next
@@ -112,7 +112,7 @@ Public Class equationViewer
 
 
         ' On the final stage steps wraps to 1, so the next call starts the solution over.
-        If steps < s.steps.Count + 1 Then
+        If steps < solution.steps.Count + 1 Then
             steps += 1
         Else
             steps = 1

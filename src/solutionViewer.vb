@@ -13,7 +13,7 @@ Public Class solutionViewer
     ''' last stage adds the answer and wraps steps to 1, and the Boolean return is then False.
     ''' </summary>
     Function drawSteps(ByRef steps As Integer) As Boolean
-        Dim rows As List(Of line) = viewer.s.steps
+        Dim rows As List(Of line) = viewer.solution.steps
         Dim lines As New List(Of String)
         For i As Integer = 0 To Math.Min(steps, rows.Count) - 1
             lines.Add(rows(i).ToString)
